@@ -1,0 +1,61 @@
+Partial Class frmConsult
+    Inherits DevComponents.DotNetBar.OfficeForm
+#Region " Windows Form Designer generated code "
+    Friend WithEvents pnlTitle As DevComponents.DotNetBar.PanelEx
+    Friend WithEvents cmdList As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents cmdSave As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents cmdCancel As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents cmdSearch As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents cmdExit As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents cmdDelete As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents cmdPrint As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents chkAll As DevComponents.DotNetBar.Controls.CheckBoxX
+    Friend WithEvents YmdLabel As DevComponents.DotNetBar.LabelX
+    Friend WithEvents pnl_List As DevComponents.DotNetBar.PanelEx
+    Friend WithEvents PanelEx3 As DevComponents.DotNetBar.PanelEx
+    Friend WithEvents pnlConsultation As DevComponents.DotNetBar.PanelEx
+    Friend WithEvents barConsultation As DevComponents.DotNetBar.Bar
+    Friend WithEvents LabelItem2 As DevComponents.DotNetBar.LabelItem
+    Friend WithEvents cmdCCodeSeek As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents cmdCCodeAdd As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents pnlRequest As DevComponents.DotNetBar.PanelEx
+    Friend WithEvents barRequest As DevComponents.DotNetBar.Bar
+    Friend WithEvents LabelItem1 As DevComponents.DotNetBar.LabelItem
+    Friend WithEvents cmdRCodeSeek As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents cmdRCodeAdd As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ExpandableSplitter1 As DevComponents.DotNetBar.ExpandableSplitter
+    Friend WithEvents pnlConsult As DevComponents.DotNetBar.PanelEx
+    Friend WithEvents pnlPatient As DevComponents.DotNetBar.PanelEx
+    Friend WithEvents lblBsCode As DevComponents.DotNetBar.LabelX
+    Friend WithEvents lblSexAge As DevComponents.DotNetBar.LabelX
+    Friend WithEvents LabelX3 As DevComponents.DotNetBar.LabelX
+    Friend WithEvents LabelX2 As DevComponents.DotNetBar.LabelX
+    Friend WithEvents lblSuname As DevComponents.DotNetBar.LabelX
+    Friend WithEvents StartDateInput As DevComponents.Editors.DateTimeAdv.DateTimeInput
+    Friend WithEvents LabelX9 As DevComponents.DotNetBar.LabelX
+    Friend WithEvents LabelX12 As DevComponents.DotNetBar.LabelX
+    Friend WithEvents LabelX8 As DevComponents.DotNetBar.LabelX
+    Friend WithEvents LabelX7 As DevComponents.DotNetBar.LabelX
+    Public WithEvents cmbGubun As DevComponents.DotNetBar.Controls.ComboBoxEx
+    Public WithEvents cmbFromJinchal As DevComponents.DotNetBar.Controls.ComboBoxEx
+    Public WithEvents cmbFromYuhyung As DevComponents.DotNetBar.Controls.ComboBoxEx
+    Friend WithEvents EndDateInput As DevComponents.Editors.DateTimeAdv.DateTimeInput
+    Friend WithEvents LabelX13 As DevComponents.DotNetBar.LabelX
+    Friend WithEvents LabelX11 As DevComponents.DotNetBar.LabelX
+    Friend WithEvents LabelX10 As DevComponents.DotNetBar.LabelX
+    Public WithEvents cmbToJinchal As DevComponents.DotNetBar.Controls.ComboBoxEx
+    Public WithEvents ToTypeCombo As DevComponents.DotNetBar.Controls.ComboBoxEx
+    Friend WithEvents Line1 As DevComponents.DotNetBar.Controls.Line
+    Friend WithEvents txtConsult As DevComponents.DotNetBar.Controls.TextBoxX
+    Friend WithEvents txtRequest As DevComponents.DotNetBar.Controls.TextBoxX
+    Friend WithEvents pnl_Consult As DevComponents.DotNetBar.PanelEx
+    Friend WithEvents pnl_Batch As DevComponents.DotNetBar.PanelEx
+    Friend WithEvents cmbEnd As DevComponents.DotNetBar.Controls.ComboBoxEx
+    Friend WithEvents cmdBatchSave As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents LabelX5 As DevComponents.DotNetBar.LabelX
+    Friend WithEvents SeekPanel As DevComponents.DotNetBar.PanelEx
+    Friend WithEvents lblList As DevComponents.DotNetBar.LabelX
+    Friend WithEvents tabList As DevComponents.DotNetBar.SuperTabControl
+    Friend WithEvents SuperTabControlPanel1 As DevComponents.DotNetBar.SuperTabControlPanel
+#End Region
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmConsult
+    Inherits DevComponents.DotNetBar.OfficeForm
+
+    Friend WithEvents SuperTabItem1 As DevComponents.DotNetBar.SuperTabItem
+    Friend WithEvents SuperTabControlPanel2 As DevComponents.DotNetBar.SuperTabControlPanel
+    Friend WithEvents SuperTabItem2 As DevComponents.DotNetBar.SuperTabItem
+    Friend WithEvents LabelX4 As DevComponents.DotNetBar.LabelX
+    Friend WithEvents txtSeek As DevComponents.DotNetBar.Controls.TextBoxX
+    Friend WithEvents sprList As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents sprList_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents pnlHistory As DevComponents.DotNetBar.PanelEx
+    Friend WithEvents LabelX14 As DevComponents.DotNetBar.LabelX
+    Friend WithEvents sprHistory As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents sprHistory_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents chkHistoryAll As DevComponents.DotNetBar.Controls.CheckBoxX
+    Friend WithEvents lblChart As DevComponents.DotNetBar.LabelX
+    Friend WithEvents LabelX15 As DevComponents.DotNetBar.LabelX
+    Friend WithEvents cmdSeek As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents LabelX1 As DevComponents.DotNetBar.LabelX
+    Friend WithEvents LabelX6 As DevComponents.DotNetBar.LabelX
+    Friend WithEvents dtpEndymd As DevComponents.Editors.DateTimeAdv.DateTimeInput
+    Friend WithEvents cmdListPrint As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents cmdListExel As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents pdlgConsult As System.Windows.Forms.PrintDialog
+    Friend WithEvents sdlgConsult As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents ctmsSelect As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiSelect전체선택 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSelect전체선택취소 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSelect선택 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSelect선택취소 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSelect타유형협진선택 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSelect양한방협진선택 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSelect일반협진선택 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSelect정신과협진선택 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SuperTabControlPanel3 As DevComponents.DotNetBar.SuperTabControlPanel
+    Friend WithEvents SuperTabItem3 As DevComponents.DotNetBar.SuperTabItem
+    Friend WithEvents dteSymd As DevExpressLib.Controls.DateEditEx
+    Friend WithEvents StackPanel1 As DevExpress.Utils.Layout.StackPanel
+    Friend WithEvents dteEymd As DevExpressLib.Controls.DateEditEx
+    Friend WithEvents LabelX17 As DevComponents.DotNetBar.LabelX
+    Friend WithEvents chkEmergency As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents LabelX16 As DevComponents.DotNetBar.LabelX
+    Friend WithEvents dtpETime As DevComponents.Editors.DateTimeAdv.DateTimeInput
+    Friend WithEvents LabelX18 As DevComponents.DotNetBar.LabelX
+    Friend WithEvents dtpSTime As DevComponents.Editors.DateTimeAdv.DateTimeInput
+    Friend WithEvents btnENowTime As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnSNowTime As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents ConsultDateLabel As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents dtpConETime As DevComponents.Editors.DateTimeAdv.DateTimeInput
+    Friend WithEvents cmdConsultPeriod As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmi열람요청 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ChkEndYmdLock As DevComponents.DotNetBar.CheckBoxItem
+End Class

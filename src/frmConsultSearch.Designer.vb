@@ -1,0 +1,148 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmConsultSearch
+    Inherits DevComponents.DotNetBar.OfficeForm
+
+    'Form은 Dispose를 재정의하여 구성 요소 목록을 정리합니다.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows Form 디자이너에 필요합니다.
+    Private components As System.ComponentModel.IContainer
+
+    '참고: 다음 프로시저는 Windows Form 디자이너에 필요합니다.
+    '수정하려면 Windows Form 디자이너를 사용하십시오.  
+    '코드 편집기를 사용하여 수정하지 마십시오.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmConsultSearch))
+        Me.PanelEx1 = New DevComponents.DotNetBar.PanelEx()
+        Me.LabelX1 = New DevComponents.DotNetBar.LabelX()
+        Me.opt_Compete = New DevComponents.DotNetBar.Controls.CheckBoxX()
+        Me.opt_notCompete = New DevComponents.DotNetBar.Controls.CheckBoxX()
+        Me.btn_Exit = New DevComponents.DotNetBar.ButtonX()
+        Me.sgc_ConsultationList = New DevComponents.DotNetBar.SuperGrid.SuperGridControl()
+        Me.PanelEx1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'PanelEx1
+        '
+        Me.PanelEx1.CanvasColor = System.Drawing.SystemColors.Control
+        Me.PanelEx1.ColorSchemeStyle = DevComponents.DotNetBar.eDotNetBarStyle.StyleManagerControlled
+        Me.PanelEx1.Controls.Add(Me.LabelX1)
+        Me.PanelEx1.Controls.Add(Me.opt_Compete)
+        Me.PanelEx1.Controls.Add(Me.opt_notCompete)
+        Me.PanelEx1.Controls.Add(Me.btn_Exit)
+        Me.PanelEx1.DisabledBackColor = System.Drawing.Color.Empty
+        Me.PanelEx1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.PanelEx1.Location = New System.Drawing.Point(0, 0)
+        Me.PanelEx1.Name = "PanelEx1"
+        Me.PanelEx1.Size = New System.Drawing.Size(559, 37)
+        Me.PanelEx1.Style.Alignment = System.Drawing.StringAlignment.Center
+        Me.PanelEx1.Style.BackColor1.ColorSchemePart = DevComponents.DotNetBar.eColorSchemePart.PanelBackground
+        Me.PanelEx1.Style.BackColor2.ColorSchemePart = DevComponents.DotNetBar.eColorSchemePart.PanelBackground2
+        Me.PanelEx1.Style.Border = DevComponents.DotNetBar.eBorderType.SingleLine
+        Me.PanelEx1.Style.BorderColor.ColorSchemePart = DevComponents.DotNetBar.eColorSchemePart.PanelBorder
+        Me.PanelEx1.Style.ForeColor.ColorSchemePart = DevComponents.DotNetBar.eColorSchemePart.PanelText
+        Me.PanelEx1.Style.GradientAngle = 90
+        Me.PanelEx1.TabIndex = 4
+        '
+        'LabelX1
+        '
+        Me.LabelX1.BackgroundStyle.CornerType = DevComponents.DotNetBar.eCornerType.Square
+        Me.LabelX1.Font = New System.Drawing.Font("굴림", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(129, Byte))
+        Me.LabelX1.FontBold = True
+        Me.LabelX1.Location = New System.Drawing.Point(7, 5)
+        Me.LabelX1.Name = "LabelX1"
+        Me.LabelX1.Size = New System.Drawing.Size(224, 28)
+        Me.LabelX1.TabIndex = 30
+        Me.LabelX1.Text = "Consultation 조회...."
+        '
+        'opt_Compete
+        '
+        Me.opt_Compete.AutoSize = True
+        Me.opt_Compete.BackgroundStyle.CornerType = DevComponents.DotNetBar.eCornerType.Square
+        Me.opt_Compete.CheckBoxStyle = DevComponents.DotNetBar.eCheckBoxStyle.RadioButton
+        Me.opt_Compete.Location = New System.Drawing.Point(416, 15)
+        Me.opt_Compete.Name = "opt_Compete"
+        Me.opt_Compete.Size = New System.Drawing.Size(51, 18)
+        Me.opt_Compete.Style = DevComponents.DotNetBar.eDotNetBarStyle.StyleManagerControlled
+        Me.opt_Compete.TabIndex = 29
+        Me.opt_Compete.Text = "완료"
+        '
+        'opt_notCompete
+        '
+        Me.opt_notCompete.AutoSize = True
+        Me.opt_notCompete.BackgroundStyle.CornerType = DevComponents.DotNetBar.eCornerType.Square
+        Me.opt_notCompete.CheckBoxStyle = DevComponents.DotNetBar.eCheckBoxStyle.RadioButton
+        Me.opt_notCompete.Checked = True
+        Me.opt_notCompete.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.opt_notCompete.CheckValue = "Y"
+        Me.opt_notCompete.Location = New System.Drawing.Point(347, 15)
+        Me.opt_notCompete.Name = "opt_notCompete"
+        Me.opt_notCompete.Size = New System.Drawing.Size(64, 18)
+        Me.opt_notCompete.Style = DevComponents.DotNetBar.eDotNetBarStyle.StyleManagerControlled
+        Me.opt_notCompete.TabIndex = 29
+        Me.opt_notCompete.Text = "미완료"
+        '
+        'btn_Exit
+        '
+        Me.btn_Exit.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.btn_Exit.BackColor = System.Drawing.Color.Blue
+        Me.btn_Exit.ColorTable = DevComponents.DotNetBar.eButtonColor.Flat
+        Me.btn_Exit.Location = New System.Drawing.Point(474, 3)
+        Me.btn_Exit.Name = "btn_Exit"
+        Me.btn_Exit.Size = New System.Drawing.Size(80, 30)
+        Me.btn_Exit.Style = DevComponents.DotNetBar.eDotNetBarStyle.StyleManagerControlled
+        Me.btn_Exit.Symbol = ChrW(&HF011)
+        Me.btn_Exit.SymbolColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btn_Exit.SymbolSize = 15.0!
+        Me.btn_Exit.TabIndex = 28
+        Me.btn_Exit.Text = "종료"
+        '
+        'sgc_ConsultationList
+        '
+        Me.sgc_ConsultationList.Dock = System.Windows.Forms.DockStyle.Fill
+        '
+        '
+        '
+        Me.sgc_ConsultationList.FilterExprColors.SysFunction = System.Drawing.Color.DarkRed
+        Me.sgc_ConsultationList.LicenseKey = "F962CEC7-CD8F-4911-A9E9-CAB39962FC1F"
+        Me.sgc_ConsultationList.Location = New System.Drawing.Point(0, 37)
+        Me.sgc_ConsultationList.Name = "sgc_ConsultationList"
+        Me.sgc_ConsultationList.Size = New System.Drawing.Size(559, 601)
+        Me.sgc_ConsultationList.TabIndex = 5
+        Me.sgc_ConsultationList.Text = "SuperGridControl1"
+        '
+        'frmConsultSearch
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(559, 638)
+        Me.Controls.Add(Me.sgc_ConsultationList)
+        Me.Controls.Add(Me.PanelEx1)
+        Me.DoubleBuffered = True
+        Me.EnableGlass = False
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.MinimumSize = New System.Drawing.Size(575, 676)
+        Me.Name = "frmConsultSearch"
+        Me.Text = "Consultation 조회"
+        Me.PanelEx1.ResumeLayout(False)
+        Me.PanelEx1.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents PanelEx1 As DevComponents.DotNetBar.PanelEx
+    Friend WithEvents btn_Exit As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents sgc_ConsultationList As DevComponents.DotNetBar.SuperGrid.SuperGridControl
+    Friend WithEvents LabelX1 As DevComponents.DotNetBar.LabelX
+    Friend WithEvents opt_Compete As DevComponents.DotNetBar.Controls.CheckBoxX
+    Friend WithEvents opt_notCompete As DevComponents.DotNetBar.Controls.CheckBoxX
+End Class
