@@ -340,7 +340,7 @@ Partial Public Class frmConsult
         Temp = JinchalCheck(ocrR.toJinchal, ocrR.Ymd)
 
         If Mid(Temp, 1, 1) = "N" Then
-            Msg(Mid(Temp, 3), MessageBoxButtons.OK, 1, "")
+            Msg(Mid(Temp, 2), MessageBoxButtons.OK, 1, "")
             Return False
         End If
         ocrR.toSaup = Mid(Temp, 2, 2)

@@ -378,7 +378,7 @@ Partial Public Class frmConsult
                             cR.CEnd = "0"
                             cR.Ymd = Format(DateAdd("d", 1, Format(myVal(endYmd), "0000-00-00")), "yyyyMMdd")
                             cR.Endymd = "99991231"
-                            cR.bsCode = bsCodeSeek(myCon, cR.Chart, cR.Ibymd, cR.Ymd, "")
+                            cR.bsCode = ibwonByungsilSeek(cR.Chart, cR.Ibymd, cR.Ymd, "")
                             cR.Etc2 = sTime
 
                             If SettingsBool.진료실_Consult답변시간반복안함 Then cR.Etc3 = ""

@@ -12,8 +12,6 @@ Imports cspRefInterface
 Partial Public Class frmConsult
     Inherits DevComponents.DotNetBar.OfficeForm
 
-    Private Property Eymd As String
-
 #Region " 인쇄하기 관련 "
     Private Sub PrintRaiser(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         Dim prt As New clsDrawPrint
@@ -326,7 +324,7 @@ Partial Public Class frmConsult
 
         ' seekStr is fixed-width. Characters 1-8 are the chart, 9-10 the Yuhyung and 11-18 the
         ' Ibymd. Eymd is passed as the reference date for the admission lookup.
-        If Trim(seekStr) <> "" Then ibwonRead(Left(seekStr, 8), Mid(seekStr, 9, 2), Mid(seekStr, 11, 8), Eymd)
+        If Trim(seekStr) <> "" Then ibwonRead(Strings.Left(seekStr, 8), Mid(seekStr, 9, 2), Mid(seekStr, 11, 8), Eymd)
 
     End Sub
 
@@ -377,7 +375,7 @@ Partial Public Class frmConsult
             .Suname = Trim(dt.Rows(0).Item("it_suname") & "")
             .Sex = Trim(dt.Rows(0).Item("it_sex") & "")
             ' Only the first three characters of the AgeCalculate result are converted to the age.
-            .Nai = myVal(Left(AgeCalculate(.Ymd, Trim(dt.Rows(0).Item("it_birthday") & "")), 3))
+            .Nai = myVal(Strings.Left(AgeCalculate(.Ymd, Trim(dt.Rows(0).Item("it_birthday") & "")), 3))
             .bsCode = Trim(dt.Rows(0).Item("it_bscode") & "")
             .Request = ""
             .Consult = ""

@@ -37,8 +37,8 @@ Partial Public Class frmConsult
         Dim sType As String
 
         '인쇄자료구분
-        If Me.tabList.SelectedTabIndex = 0 Then
-            ' Tab 0 holds completed referrals; every other tab is labelled in progress.
+        If Me.tabList.SelectedTabIndex = 1 Then
+            ' Tab 1 holds completed referrals; every other tab is labelled in progress.
             sType = "협진완료"
         Else
             sType = "협진중"

@@ -1,0 +1,57 @@
+' 출력 그리기 (cspDrawPrint): the report page is a grid of columns and rows, and text, lines and
+' pictures are placed on it by their row and column numbers.
+Namespace Global.cspDrawPrint
+    Public Class clsDrawPrint
+        Private mArgs As Printing.PrintPageEventArgs
+        Private mFont As New Font("굴림", 10)
+        Private mCol, mRow As Single
+        Private mLeft, mTop As Single
+
+        ''' <summary>
+        ''' Divides the page's margin area into nCols columns and nRows rows, moved by X and Y.
+        ''' </summary>
+        Public Sub Set_Position(e As Printing.PrintPageEventArgs, nCols As Integer, nRows As Integer, X As Single, Y As Single)
+            mArgs = e
+            With e.MarginBounds
+                mCol = .Width / nCols
+                mRow = .Height / nRows
+                mLeft = .Left + X
+                mTop = .Top + Y
+            End With
+        End Sub
+
+        Public Sub Font(Name As String, Size As Single, Style As FontStyle, Unit As GraphicsUnit, CharSet As Byte)
+            mFont = New Font(Name, Size, Style, Unit, CharSet)
+        End Sub
+
+        Private Function Cell(RowF As Single, RowT As Single, ColF As Single, ColT As Single) As RectangleF
+            Return New RectangleF(mLeft + ColF * mCol, mTop + RowF * mRow, (ColT - ColF) * mCol, (RowT - RowF) * mRow)
+        End Function
+
+        ''' <summary>
+        ''' Text in rows RowF..RowT and columns ColF..ColT, aligned "L", "C" or "R" and centred in
+        ''' height; dX and dY move it by whole columns and rows.
+        ''' </summary>
+        Public Sub myCelText_ForVB(Text As String, RowF As Single, RowT As Single, ColF As Single, ColT As Single, Align As String, dX As Single, dY As Single)
+            If Text = "" Then Exit Sub
+            Using sf As New StringFormat(StringFormatFlags.NoClip Or StringFormatFlags.NoWrap)
+                sf.Alignment = If(Align = "C", StringAlignment.Center, If(Align = "R", StringAlignment.Far, StringAlignment.Near))
+                sf.LineAlignment = StringAlignment.Center
+                mArgs.Graphics.DrawString(Text, mFont, Brushes.Black, Cell(RowF + dY, RowT + dY, ColF + dX, ColT + dX), sf)
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' A box from (ColF, RowF) to (ColT, RowT); with one row it is a line.
+        ''' </summary>
+        Public Sub myDrawBox(ColF As Single, RowF As Single, ColT As Single, RowT As Single)
+            Dim r As RectangleF = Cell(RowF, RowT, ColF, ColT)
+            mArgs.Graphics.DrawRectangle(Pens.Black, r.X, r.Y, r.Width, r.Height)
+        End Sub
+
+        Public Sub myDrawPic(Img As Image, ColF As Single, RowF As Single, ColT As Single, RowT As Single)
+            If Img Is Nothing Then Exit Sub
+            mArgs.Graphics.DrawImage(Img, Cell(RowF, RowT, ColF, ColT))
+        End Sub
+    End Class
+End Namespace
