@@ -1,0 +1,89 @@
+' Test helpers: the test database made anew from schema.sql and seed.sql, the program's state as the
+' start sets it, and answers to the dialogs the program shows (as a user clicks them).
+Imports System.IO
+Imports MySql.Data.MySqlClient
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module TestDb
+    Private ReadOnly Handled As New HashSet(Of Form)
+    Private ReadOnly Waiting As New List(Of Timer)
+
+    ''' <summary>
+    ''' Makes zalrino_test and zalrino_testlog anew with the seed rows and sets the start's state.
+    ''' </summary>
+    Public Sub Reset(Optional Setup240 As String = "N")
+        Waiting.ForEach(Sub(x) x.Stop())
+        If myCon Is Nothing Then
+            myCon = New MySqlConnection("server=127.0.0.1;user id=zalrino;password=zalrino;charset=utf8mb4;allow user variables=true")
+            myCon.Open()
+        End If
+        Run("DROP DATABASE IF EXISTS zalrino_test; CREATE DATABASE zalrino_test; DROP DATABASE IF EXISTS zalrino_testlog; CREATE DATABASE zalrino_testlog; USE zalrino_test;")
+        Run(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.sql")))
+        Run(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "seed.sql")))
+        WSREC = New cspVarSetup.clsVarSetup.wsRecord With {.DBDir = "zalrino_test", .Setup240 = Setup240, .Setup136 = "0"}
+        WKSREC(1).Myung1 = "시험병원"
+        SettingsBool.진료실_Consult환자별조회 = False
+        SettingsBool.진료실_Consult답변시간반복안함 = False
+    End Sub
+
+    Public Sub Run(sSql As String)
+        Using cmd As New MySqlCommand(sSql, myCon)
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Public Function Rows(sSql As String) As DataTable
+        Return My_SELECT(myCon, sSql, "zalrino_test")
+    End Function
+
+    ''' <summary>
+    ''' Opens the consult window for a user of member the way the start does.
+    ''' </summary>
+    Public Function Open(UserID As String, Optional ConsultSide As Boolean = False) As frmConsult
+        Dim frm As frmConsult = modMain.StartConsult(UserID, ConsultSide)
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    ''' <summary>
+    ''' Runs Act on the first visible form of that type name once it shows (in a modal loop too).
+    ''' </summary>
+    Public Sub WhenShown(TypeName As String, Act As Action(Of Form))
+        Dim t As New Timer With {.Interval = 50}
+        Waiting.Add(t)
+        AddHandler t.Tick, Sub()
+                               Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType().Name = TypeName AndAlso x.Visible AndAlso Not Handled.Contains(x))
+                               If f Is Nothing Then Exit Sub
+                               t.Stop()
+                               Handled.Add(f)
+                               Act(f)
+                           End Sub
+        t.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next message boxes in turn with the buttons named ("Yes", "No", "OK") and
+    ''' gives back the messages they showed.
+    ''' </summary>
+    Public Function Answer(ParamArray Buttons() As String) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim nextBox As Action(Of Form) = Nothing
+        nextBox = Sub(f)
+                      seen.Add(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                      Dim sButton As String = Buttons(seen.Count - 1)
+                      If seen.Count < Buttons.Length Then WhenShown("MessageBoxForm", nextBox)
+                      f.Controls.OfType(Of Button).First(Function(b) b.Text = sButton).PerformClick()
+                  End Sub
+        WhenShown("MessageBoxForm", nextBox)
+        Return seen
+    End Function
+
+    ''' <summary>
+    ''' The control of that name on the form, at any depth.
+    ''' </summary>
+    Public Function Ctl(f As Form, Name As String) As Control
+        Return f.Controls.Find(Name, True).First()
+    End Function
+End Module
