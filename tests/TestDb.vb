@@ -21,7 +21,7 @@ Public Module TestDb
         Run("DROP DATABASE IF EXISTS zalrino_test; CREATE DATABASE zalrino_test; DROP DATABASE IF EXISTS zalrino_testlog; CREATE DATABASE zalrino_testlog; USE zalrino_test;")
         Run(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.sql")))
         Run(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "seed.sql")))
-        WSREC = New cspVarSetup.clsVarSetup.wsRecord With {.DBDir = "zalrino_test", .Setup240 = Setup240, .Setup136 = "0"}
+        WSREC = New pelnodexVarSetup.clsVarSetup.wsRecord With {.DBDir = "zalrino_test", .Setup240 = Setup240, .Setup136 = "0"}
         WKSREC(1).Myung1 = "시험병원"
         SettingsBool.진료실_Consult환자별조회 = False
         SettingsBool.진료실_Consult답변시간반복안함 = False
