@@ -6,11 +6,13 @@ Imports MySql.Data.MySqlClient
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Module TestDb
+    ' The test database (ZALRINO_TEST_DB, else zalrino_test); its log database adds "log".
+    Public ReadOnly Db As String = If(Environment.GetEnvironmentVariable("ZALRINO_TEST_DB"), "zalrino_test")
     Private ReadOnly Handled As New HashSet(Of Form)
     Private ReadOnly Waiting As New List(Of Timer)
 
     ''' <summary>
-    ''' Makes zalrino_test and zalrino_testlog anew with the seed rows and sets the start's state.
+    ''' Makes the test database and its log database anew with the seed rows and sets the start's state.
     ''' </summary>
     Public Sub Reset(Optional Setup240 As String = "N")
         Waiting.ForEach(Sub(x) x.Stop())
@@ -18,10 +20,10 @@ Public Module TestDb
             myCon = New MySqlConnection("server=127.0.0.1;user id=zalrino;password=zalrino;charset=utf8mb4;allow user variables=true")
             myCon.Open()
         End If
-        Run("DROP DATABASE IF EXISTS zalrino_test; CREATE DATABASE zalrino_test; DROP DATABASE IF EXISTS zalrino_testlog; CREATE DATABASE zalrino_testlog; USE zalrino_test;")
+        Run($"DROP DATABASE IF EXISTS {Db}; CREATE DATABASE {Db}; DROP DATABASE IF EXISTS {Db}log; CREATE DATABASE {Db}log; USE {Db};")
         Run(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.sql")))
         Run(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "seed.sql")))
-        WSREC = New pelnodexVarSetup.clsVarSetup.wsRecord With {.DBDir = "zalrino_test", .Setup240 = Setup240, .Setup136 = "0"}
+        WSREC = New pelnodexVarSetup.clsVarSetup.wsRecord With {.DBDir = Db, .Setup240 = Setup240, .Setup136 = "0"}
         WKSREC(1).Myung1 = "시험병원"
         SettingsBool.진료실_Consult환자별조회 = False
         SettingsBool.진료실_Consult답변시간반복안함 = False
@@ -34,7 +36,7 @@ Public Module TestDb
     End Sub
 
     Public Function Rows(sSql As String) As DataTable
-        Return My_SELECT(myCon, sSql, "zalrino_test")
+        Return My_SELECT(myCon, sSql, Db)
     End Function
 
     ''' <summary>
