@@ -88,4 +88,21 @@ Public Module TestDb
     Public Function Ctl(f As Form, Name As String) As Control
         Return f.Controls.Find(Name, True).First()
     End Function
+    ''' <summary>
+    ''' A mouse click on a cell of the grid (Row -1: the column header), where the user sees it:
+    ''' row header 36 px, column header 22 px, rows 20 px from the top row, visible columns at their
+    ''' widths (the sheet is not scrolled sideways).
+    ''' </summary>
+    Public Sub ClickCell(spr As FarPoint.Win.Spread.FpSpread, Row As Integer, Col As Integer, Optional Button As MouseButtons = MouseButtons.Left)
+        Dim sh = spr.Sheets(0)
+        Dim x As Integer = 36
+        For c As Integer = 0 To Col - 1
+            If sh.Columns.Get(c).Visible Then x += CInt(sh.Columns.Get(c).Width)
+        Next
+        Dim y As Integer = If(Row < 0, 11, 22 + (Row - sh.TopRow) * 20 + 10)
+        Dim e As New MouseEventArgs(Button, 1, x + 5, y, 0)
+        For Each sName As String In {"OnMouseDown", "OnMouseUp"}
+            spr.GetType().GetMethod(sName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(spr, {e})
+        Next
+    End Sub
 End Module
