@@ -8,15 +8,17 @@ Namespace Global.cspDrawPrint
         Private mLeft, mTop As Single
 
         ''' <summary>
-        ''' Divides the page's margin area into nCols columns and nRows rows, moved by X and Y.
+        ''' Divides the page into nCols columns and nRows rows, moved by X and Y.
         ''' </summary>
         Public Sub Set_Position(e As Printing.PrintPageEventArgs, nCols As Integer, nRows As Integer, X As Single, Y As Single)
             mArgs = e
-            With e.MarginBounds
-                mCol = .Width / nCols
-                mRow = .Height / nRows
-                mLeft = .Left + X
-                mTop = .Top + Y
+            ' Drawn in points (1/100 inch x 0.72): Mono places text right only in this unit.
+            e.Graphics.PageUnit = GraphicsUnit.Point
+            With e.PageBounds
+                mCol = .Width * 0.72F / nCols
+                mRow = .Height * 0.72F / nRows
+                mLeft = (.Left + X) * 0.72F
+                mTop = (.Top + Y) * 0.72F
             End With
         End Sub
 
