@@ -62,6 +62,7 @@ Namespace Global.DevComponents.Editors.DateTimeAdv
         Public Property TimeSelectorType As eTimeSelectorType
         Public Event ButtonDropDownClick As CancelEventHandler
         Public Event PopupClose As EventHandler
+        Public Event ValueChanged As EventHandler
 
         Public Sub New()
             ButtonDropDown.Button = mButton
@@ -80,8 +81,10 @@ Namespace Global.DevComponents.Editors.DateTimeAdv
                 Return mValue
             End Get
             Set(value As Date)
+                Dim dOld As Date = mValue
                 mValue = value
                 mBox.Text = Shown()
+                If mValue <> dOld Then RaiseEvent ValueChanged(Me, EventArgs.Empty)
             End Set
         End Property
 
@@ -143,8 +146,7 @@ Namespace Global.DevComponents.Editors.DateTimeAdv
         Private Sub Commit()
             Dim d As Date
             If mBox.Text = Shown() Then Return
-            If TryRead(mBox.Text, d) Then mValue = d
-            mBox.Text = Shown()
+            If TryRead(mBox.Text, d) Then Value = d Else mBox.Text = Shown()
         End Sub
 
         Private Sub BoxKeyDown(sender As Object, e As KeyEventArgs)
