@@ -1,6 +1,5 @@
 ' Stand-in for the FarPoint Spread grid: the FpSpread control (drawing, scrolling, clicks, check boxes) and saving its sheets as .xls through NPOI.
 Imports System.ComponentModel
-Imports System.Linq
 Imports NPOI.HSSF.UserModel
 
 Namespace Global.FarPoint.Win.Spread

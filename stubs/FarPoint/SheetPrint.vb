@@ -1,6 +1,5 @@
 ' Stand-in for the FarPoint Spread grid: print settings and printing a sheet (header codes, column headers, cells) through System.Drawing.Printing.
 Imports System.Drawing.Printing
-Imports System.Linq
 
 Namespace Global.FarPoint.Win.Spread
     Public Enum PrintType

@@ -1,6 +1,5 @@
 ' Stand-in for the FarPoint Spread grid: the sheet model (cells, columns, headers, sorting, selection) and the designer's setting types.
 Imports System.ComponentModel
-Imports System.Linq
 
 Namespace Global.FarPoint.Win.Spread.Model
     Public Enum ReferenceStyle
