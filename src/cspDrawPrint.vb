@@ -5,7 +5,7 @@ Namespace Global.cspDrawPrint
         Private mArgs As Printing.PrintPageEventArgs
         Private mFont As New Font("굴림", 10)
         Private mCol, mRow As Single
-        Private mLeft, mTop As Single
+        Private mLeft, mTop, mRight As Single
 
         ''' <summary>
         ''' Divides the page into nCols columns and nRows rows, moved by X and Y.
@@ -19,11 +19,13 @@ Namespace Global.cspDrawPrint
                 mRow = .Height * 0.72F / nRows
                 mLeft = (.Left + X) * 0.72F
                 mTop = (.Top + Y) * 0.72F
+                mRight = (.Right + X) * 0.72F
             End With
         End Sub
 
         Public Sub Font(Name As String, Size As Single, Style As FontStyle, Unit As GraphicsUnit, CharSet As Byte)
-            mFont = New Font(Name, Size, Style, Unit, CharSet)
+            ' Drawn in points, a size in points is one in page (World) units: Mono draws a Point font here a third larger.
+            mFont = New Font(Name, Size, Style, If(Unit = GraphicsUnit.Point, GraphicsUnit.World, Unit), CharSet)
         End Sub
 
         Private Function Cell(RowF As Single, RowT As Single, ColF As Single, ColT As Single) As RectangleF
@@ -32,14 +34,20 @@ Namespace Global.cspDrawPrint
 
         ''' <summary>
         ''' Text in rows RowF..RowT and columns ColF..ColT, aligned "L", "C" or "R" and centred in
-        ''' height; dX and dY move it by whole columns and rows.
+        ''' height; dX and dY move it by whole columns and rows. A left-aligned text that would run off
+        ''' the page is drawn in a smaller size that fits its columns.
         ''' </summary>
         Public Sub myCelText_ForVB(Text As String, RowF As Single, RowT As Single, ColF As Single, ColT As Single, Align As String, dX As Single, dY As Single)
             If Text = "" Then Exit Sub
             Using sf As New StringFormat(StringFormatFlags.NoClip Or StringFormatFlags.NoWrap)
                 sf.Alignment = If(Align = "C", StringAlignment.Center, If(Align = "R", StringAlignment.Far, StringAlignment.Near))
                 sf.LineAlignment = StringAlignment.Center
-                mArgs.Graphics.DrawString(Text, mFont, Brushes.Black, Cell(RowF + dY, RowT + dY, ColF + dX, ColT + dX), sf)
+                Dim r As RectangleF = Cell(RowF + dY, RowT + dY, ColF + dX, ColT + dX)
+                Dim w As Single = mArgs.Graphics.MeasureString(Text, mFont, PointF.Empty, sf).Width
+                Dim fit As Single = If(sf.Alignment = StringAlignment.Near AndAlso r.X + w > mRight, r.Width / w, 1)
+                Using f As New Font(mFont.FontFamily, mFont.Size * fit, mFont.Style, mFont.Unit)
+                    mArgs.Graphics.DrawString(Text, f, Brushes.Black, r, sf)
+                End Using
             End Using
         End Sub
 

@@ -133,7 +133,7 @@ Partial Public Class frmConsult
         Sql = Sql & " '" & crR.bsCode & "', "
         Sql = Sql & " '" & crR.toJinchal & "', "
         Sql = Sql & " 'Y', "
-        Sql = Sql & " '" & Format(Now, "hhmm") & "', "
+        Sql = Sql & " '" & Format(Now, "HHmm") & "', "
         Sql = Sql & " '" & crR.Suname & "', "
         Sql = Sql & " '" & CurrentUser.ID & "', "
         Sql = Sql & " '" & addMessage & "', "

@@ -205,7 +205,7 @@ Partial Public Class frmConsult
                 Case 0
                     ' The header tag holds the select-all state. An empty tag counts as "C", so
                     ' the first click checks every row, and the next one clears them.
-                    If UCase(sprList.Sheets(0).ColumnHeader.Cells(0, 0).Tag) = "C" Or UCase(sprList.Sheets(0).ColumnHeader.Cells(0, 0).Tag) = "" Then
+                    If UCase(sprList.Sheets(0).ColumnHeader.Cells(0, 0).Tag) = "C" Or UCase(sprList.Sheets(0).ColumnHeader.Cells(0, 0).Tag & "") = "" Then
                         SpreadCheckChecked(True)
                         sprList.Sheets(0).ColumnHeader.Cells(0, 0).Tag = "U"
                     Else

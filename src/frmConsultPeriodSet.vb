@@ -7,7 +7,7 @@ Public Class frmConsultPeriodSet
     Private Sub btnExit_Click(sender As Object, e As EventArgs) Handles btnExit.Click
         Dim MySetting As New My.MySettings
         ConsultDays = MySetting.ConsultPeriod
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
@@ -16,7 +16,7 @@ Public Class frmConsultPeriodSet
         Dim MySetting As New My.MySettings
         MySetting.ConsultPeriod = ConsultDays
         MySetting.Save()
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub frmConsultPeriodSet_Load(sender As Object, e As EventArgs) Handles MyBase.Load

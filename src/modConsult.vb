@@ -794,20 +794,23 @@ Module modConsult
         End If
     End Function
     ''' <summary>
-    ''' Makes the edit control mark each wrap point as CR CR LF, collapses each mark to CR LF, and
+    ''' Marks each wrap point of the box's displayed lines as CR CR LF, collapses each mark to CR LF, and
     ''' splits on CR LF, so rArr gets one entry per line as shown on screen. For example, "abc def"
     ''' wrapped after "abc " becomes "abc " &amp; vbCr &amp; vbCr &amp; vbLf &amp; "def", then {"abc
-    ''' ", "def"}. Blank text only resizes rArr to two elements and keeps what it held.
+    ''' ", "def"}. Blank text gives rArr two empty elements.
     ''' </summary>
     Public Sub TexXtLengthCheck(Obj As DevComponents.DotNetBar.Controls.TextBoxX, ByRef rArr() As String)
         Dim tmpStr As String = ""
         If Trim(Obj.Text) = "" Then
-            ReDim Preserve rArr(1)
+            ReDim rArr(1)
             Exit Sub
         End If
 
-        Dim XPos As Long = SendMessage(Obj.Handle, EM_FMTLINES, -1, 0)
         tmpStr = Obj.Text
+        For i As Integer = Obj.GetLineFromCharIndex(tmpStr.Length) To 1 Step -1
+            Dim XPos As Integer = Obj.GetFirstCharIndexFromLine(i)
+            If XPos > 0 AndAlso tmpStr(XPos - 1) <> vbLf Then tmpStr = tmpStr.Insert(XPos, vbCr & vbCr & vbLf)
+        Next
         tmpStr = Replace(tmpStr, vbCr + vbCr, vbCr)
         rArr = Split(tmpStr, vbCrLf)
         Debug.Print(rArr.Length & "")

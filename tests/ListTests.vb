@@ -105,15 +105,13 @@ Public Class ListTests
         Assert.Equal("4", frm.cmbGubun.SelectedValue)
         Assert.Equal("한방,기침", Reasons(frm.sprHistory))
 
-        ' Header clicks on the check column alternate between all checked and all cleared (the
-        ' first click clears: the header's empty Tag reads as ChrW(0) through UCase, not as "").
+        ' Header clicks on the check column: the first checks all rows, the next clears them.
         ClickCell(frm.sprList, -1, 0)
-        Dim first As String = Checks(frm)
-        Assert.Contains(first, {"000", "111"})
+        Assert.Equal("111", Checks(frm))
         ClickCell(frm.sprList, -1, 0)
-        Assert.Equal(If(first = "111", "000", "111"), Checks(frm))
+        Assert.Equal("000", Checks(frm))
         ClickCell(frm.sprList, -1, 0)
-        Assert.Equal(first, Checks(frm))
+        Assert.Equal("111", Checks(frm))
         ClickCell(frm.sprList, -1, 3)
         Assert.Equal("두통,기침,한방", Reasons(frm.sprList))
         ClickCell(frm.sprList, -1, 3)
@@ -201,8 +199,9 @@ Public Class ListTests
         Assert.Equal(2, sh.ActiveRowIndex)
         seek("김철")
         Assert.Equal(0, sh.ActiveRowIndex)
+        seek("성춘")
         seek("없는이름")
-        Assert.Equal(0, sh.ActiveRowIndex)
+        Assert.Equal(1, sh.ActiveRowIndex)
         frm.Dispose()
     End Sub
 

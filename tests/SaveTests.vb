@@ -59,6 +59,7 @@ Public Class SaveTests
         frm.cmbToJinchal.SelectedValue = "03"
         frm.EndDateInput.Value = #9999-12-31#
         frm.txtRequest.Text = "기침이 계속됩니다"
+        Dim t0 As Date = Now
         Assert.Equal("", Save(frm))
 
         Dim con = Rows("SELECT * FROM consult").Rows(0)
@@ -69,6 +70,7 @@ Public Class SaveTests
         Dim ad = Rows("SELECT * FROM addorder").Rows(0)
         Assert.Equal("20 03 PC03 doc01", $"{ad!ad_index} {ad!ad_jinchal} {ad!ad_etc1} {ad!ad_username}")
         Assert.Contains("기침이 계속됩니다", ad!ad_message)
+        Assert.Contains(Strings.Left(ad!ad_time & "", 2), {Format(t0, "HH"), Format(Now, "HH")})
         Dim lg = Rows($"SELECT * FROM {Db}log.consultlog").Rows(0)
         Assert.Equal($"INSERT doc01 {con!con_auto} 기침이 계속됩니다", $"{lg!log_kind} {lg!log_user} {lg!con_auto} {lg!con_request}")
         Assert.Equal(1, Count("SELECT * FROM ich WHERE ch_chart = '00000123' AND ch_yuhyung = '05' AND ch_jabo = '1' AND ch_endymd = ''"))

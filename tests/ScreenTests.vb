@@ -63,8 +63,9 @@ Public Class ScreenTests
 
     ' The PDF the printer wrote since Since that holds Token (other testers print there too).
     Private Function FindPdf(Token As String, Since As Date) As String
+        Dim sDir As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         For i As Integer = 1 To 120
-            For Each f In IO.Directory.GetFiles("/root/PDF", "*.pdf")
+            For Each f In If(IO.Directory.Exists(sDir), IO.Directory.GetFiles(sDir, "*.pdf"), {})
                 If IO.File.GetLastWriteTime(f) >= Since.AddSeconds(-1) AndAlso Cmd("pdftotext", f & " -").Contains(Token) Then Return f
             Next
             Threading.Thread.Sleep(500)
@@ -99,11 +100,14 @@ Public Class ScreenTests
         End Using
         Run("UPDATE doctor SET doctor_sign = 0x" & BitConverter.ToString(ms.ToArray()).Replace("-", "") & " WHERE doctor_code IN ('01','03')")
         AddConsult("기침", "경과 양호")
+        AddConsult("빈답변의뢰", "")
+        Run("UPDATE consult SET con_ymd = '20261211' WHERE con_request = '빈답변의뢰'")
         Dim frm As frmConsult = Open("doc01")
         ClickCell(frm.sprList, 0, 2)
 
-        ' No: printed as on screen, not saved.
-        frm.txtRequest.Text = "저장안한의뢰"
+        ' No: printed as on screen, not saved; a paragraph wider than the box prints as the box wraps it.
+        Dim words As String() = Enumerable.Range(1, 40).Select(Function(i) "기침의뢰" & i.ToString("00")).ToArray()
+        frm.txtRequest.Text = "저장안한의뢰 " & String.Join(" ", words)
         Dim since As Date = Now
         Dim seen = Answer("No")
         frm.cmdPrint.PerformClick()
@@ -116,6 +120,9 @@ Public Class ScreenTests
         Assert.Contains("00000123", text)
         Assert.Contains("123호", text)
         Assert.Contains("2:30", text)
+        Assert.All(words, Sub(w) Assert.Contains(w, text))
+        Dim lines = text.Split(vbLf).ToList()
+        Assert.NotEqual(lines.FindIndex(Function(l) l.Contains(words(0))), lines.FindIndex(Function(l) l.Contains(words(39))))
         Assert.Equal(2, Cmd("pdfimages", "-list " & pdf).Split(vbLf).Count(Function(l) l.Contains(" image ")))
         IO.File.Delete(pdf)
 
@@ -134,6 +141,15 @@ Public Class ScreenTests
         seen = Answer("No")
         frm.cmdPrint.PerformClick()
         Assert.Equal("폼지를 출력하시겠습니까?", Assert.Single(seen))
+
+        ' A consult with no answer yet prints none of the answer printed before it.
+        ClickCell(frm.sprList, 1, 2)
+        since = Now
+        Answer("No")
+        frm.cmdPrint.PerformClick()
+        pdf = FindPdf("빈답변의뢰", since)
+        Assert.DoesNotContain("경과", Cmd("pdftotext", pdf & " -"))
+        IO.File.Delete(pdf)
     End Sub
 
     <Fact>
@@ -281,6 +297,7 @@ Public Class ScreenTests
                                               CType(Ctl(f, "btnSave"), Button).PerformClick()
                                           End Sub)
         MenuItem(frm.cmdExit, "의뢰기간설정").PerformClick()
+        Assert.True(frm.Enabled)
         Assert.Equal({True, False}, dropped)
         Assert.Equal(#12/17/2026#, frm.EndDateInput.Value)
         Assert.Equal(7, New Global.zalriNo.My.MySettings().ConsultPeriod)
@@ -294,6 +311,7 @@ Public Class ScreenTests
                                               CType(Ctl(f, "btnExit"), Button).PerformClick()
                                           End Sub)
         MenuItem(frm.cmdExit, "의뢰기간설정").PerformClick()
+        Assert.True(frm.Enabled)
         Assert.Equal("7", shown)
         Assert.Equal(#12/19/2026#, frm.EndDateInput.Value)
         Assert.Equal(7, New Global.zalriNo.My.MySettings().ConsultPeriod)

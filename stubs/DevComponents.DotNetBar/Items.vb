@@ -54,7 +54,10 @@ Namespace Global.DevComponents.DotNetBar
         Friend Overrides Function MakeTool(inMenu As Boolean) As ToolStripItem
             Tool = If(inMenu, New ToolStripMenuItem(Text), CType(New ToolStripButton(Text), ToolStripItem))
             Tool.ToolTipText = Tooltip
-            AddHandler Tool.Click, Sub() RaiseEvent Click(Me, EventArgs.Empty)
+            AddHandler Tool.Click, Sub()
+                                       TryCast(Tool.Owner, ItemStrip)?.CloseTip()
+                                       RaiseEvent Click(Me, EventArgs.Empty)
+                                   End Sub
             Return Tool
         End Function
     End Class
@@ -161,12 +164,25 @@ Namespace Global.DevComponents.DotNetBar
         End Sub
     End Class
 
+    ''' <summary>A tool strip whose item tooltip closes on a click as on leaving: Mono keeps it up through the click and the dialog it opens.</summary>
+    Friend Class ItemStrip
+        Inherits ToolStrip
+
+        Public Sub New()
+            MyBase.New(New ToolStripItem() {})
+        End Sub
+
+        Friend Sub CloseTip()
+            OnMouseLeave(EventArgs.Empty)
+        End Sub
+    End Class
+
     ''' <summary>A bar: its Items show in a tool strip behind the child controls the designer adds.</summary>
     Public Class Bar
         Inherits Control
         Implements ISupportInitialize
-        Private ReadOnly mStrip As New ToolStrip With {.Dock = DockStyle.Fill, .GripStyle = ToolStripGripStyle.Hidden, .CanOverflow = False}
-        Private ReadOnly mFar As New ToolStrip With {.Dock = DockStyle.Right, .GripStyle = ToolStripGripStyle.Hidden, .CanOverflow = False,
+        Private ReadOnly mStrip As New ItemStrip With {.Dock = DockStyle.Fill, .GripStyle = ToolStripGripStyle.Hidden, .CanOverflow = False}
+        Private ReadOnly mFar As New ItemStrip With {.Dock = DockStyle.Right, .GripStyle = ToolStripGripStyle.Hidden, .CanOverflow = False,
             .AutoSize = False, .LayoutStyle = ToolStripLayoutStyle.HorizontalStackWithOverflow}
         Public ReadOnly Property Items As New SubItemsCollection
         Public Property AntiAlias As Boolean

@@ -85,6 +85,15 @@ Namespace Global.DevExpress.XtraEditors
             Properties = New CheckEditProperties(Me)
             Text = "Check"
         End Sub
+
+        ' Mono trims a caption to the box's width less 17 px with its own padding ("활성" shows "활"): the
+        ' check mark and the caption are drawn here, the caption from the mark on without padding.
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            ControlPaint.DrawCheckBox(e.Graphics, 0, (Height - 13) \ 2, 13, 13, If(Checked, ButtonState.Checked, ButtonState.Normal) Or If(Enabled, ButtonState.Normal, ButtonState.Inactive))
+            Using b As New SolidBrush(If(Enabled, ForeColor, SystemColors.GrayText))
+                e.Graphics.DrawString(Text, Font, b, 16, (Height - Font.Height) \ 2, StringFormat.GenericTypographic)
+            End Using
+        End Sub
     End Class
 
     Public Class LabelControl

@@ -284,7 +284,7 @@ Namespace Global.FarPoint.Win.Spread
         Friend ReadOnly Data As New List(Of Dictionary(Of Integer, CellData))
         Friend ReadOnly Selected As New SortedSet(Of Integer)
         Friend Owner As FpSpread
-        Private top As Integer
+        Private top, activeRow As Integer
 
         Public Sub New()
             Reset()
@@ -304,7 +304,16 @@ Namespace Global.FarPoint.Win.Spread
         Public Property ReferenceStyle As Model.ReferenceStyle
         Public Property Protect As Boolean
         Public Property PrintInfo As PrintInfo
+        ' The active row; a change repaints the grid.
         Public Property ActiveRowIndex As Integer
+            Get
+                Return activeRow
+            End Get
+            Set(v As Integer)
+                activeRow = v
+                Touch()
+            End Set
+        End Property
         Public Property ActiveColumnIndex As Integer
         ' The column of the last SortRows, -1 when unsorted.
         Public Property SortColumn As Integer = -1
