@@ -43,11 +43,14 @@ Namespace Global.cspDrawPrint
                 sf.Alignment = If(Align = "C", StringAlignment.Center, If(Align = "R", StringAlignment.Far, StringAlignment.Near))
                 sf.LineAlignment = StringAlignment.Center
                 Dim r As RectangleF = Cell(RowF + dY, RowT + dY, ColF + dX, ColT + dX)
-                Dim w As Single = mArgs.Graphics.MeasureString(Text, mFont, PointF.Empty, sf).Width
-                Dim fit As Single = If(sf.Alignment = StringAlignment.Near AndAlso r.X + w > mRight, r.Width / w, 1)
-                Using f As New Font(mFont.FontFamily, mFont.Size * fit, mFont.Style, mFont.Unit)
-                    mArgs.Graphics.DrawString(Text, f, Brushes.Black, r, sf)
-                End Using
+                Dim f As Font = mFont
+                ' Mono's text widths grow in steps, not with each size: half a point less each time, measured again.
+                If sf.Alignment = StringAlignment.Near AndAlso r.X + mArgs.Graphics.MeasureString(Text, f, PointF.Empty, sf).Width > mRight Then
+                    Do
+                        f = New Font(f.FontFamily, f.Size - 0.5F, f.Style, f.Unit)
+                    Loop While f.Size > 1 AndAlso mArgs.Graphics.MeasureString(Text, f, PointF.Empty, sf).Width > r.Width
+                End If
+                mArgs.Graphics.DrawString(Text, f, Brushes.Black, r, sf)
             End Using
         End Sub
 
