@@ -5,15 +5,7 @@ Module modConsult
     Public Declare Ansi Function GetComputerName Lib "kernel32" Alias "GetComputerNameA" (ByVal lpBuffer As String,
     ByVal nSize As Long) As Long
 
-    ''' <summary>
-    ''' Win32 EM_FMTLINES message id. A nonzero wParam turns soft line-break marks on, and only
-    ''' multiline edit controls honour it.
-    ''' </summary>
-    Public Const EM_FMTLINES As Integer = &HC8
     Public CONSULTINDEX As Boolean
-    Public Declare Ansi Function SendMessage Lib "user32" Alias "SendMessageA" (
-        ByVal hwnd As Integer,
-        ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
 
 
     Public conR As ConsultRecord
