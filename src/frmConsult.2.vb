@@ -112,7 +112,9 @@ Partial Public Class frmConsult
             EndDateInput.Value = dEndDate
         End If
 
-        If ReportRepeatDay <> "" Then
+        If conR.Etc3 <> "" AndAlso Microsoft.VisualBasic.Left(conR.Etc3, 8) <> "00010101" Then
+            ' The answer date that ConsultDisplay loaded from Etc3 stays.
+        ElseIf ReportRepeatDay <> "" Then
             ' Val returns 0 for non-numeric text, so such a value gives the start date itself; "3"
             ' gives the start date plus 3 days.
             dtpConETime.Value = StartDateInput.Value.AddDays(Val(ReportRepeatDay))

@@ -68,7 +68,7 @@ Partial Public Class frmConsult
         PrintInfo.ShowShadows() = False
 
         PrintInfo.Margin = printMargin
-        PrintInfo.Header = strTitle & strPrintDate
+        PrintInfo.Header = strTitle
 
         If pdlgConsult.ShowDialog() = DialogResult.OK Then
             sprList.Sheets(0).PrintInfo = PrintInfo
@@ -211,6 +211,7 @@ Partial Public Class frmConsult
                 EndDateInput.Value = CEymd
             End If
         End If
+        Frm.Dispose()
         Frm = Nothing
     End Sub
     Private Sub cmbToJinchal_SelectedValueChanged(sender As Object, e As EventArgs) Handles cmbToJinchal.SelectedValueChanged

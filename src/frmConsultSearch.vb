@@ -102,9 +102,8 @@ Public Class frmConsultSearch
 
         vQuery = vQuery & vbLf & "SELECT con_bscode, con_gubun, con_chart, con_suname, con_sex, con_nai, con_ibymd, con_ymd, con_endymd"
         vQuery = vQuery & vbLf & "     , con_fromyuhyung, con_fromjinchal, con_toyuhyung, con_tojinchal, con_request, con_consult, con_saup, con_weibgu, con_auto, con_status"
-        ' Turns the open-ended end date '99991231' into an empty string. The alias repeats a name
-        ' already in the column list above.
-        vQuery = vQuery & vbLf & "     , (CASE WHEN a.con_endymd = '99991231' THEN '' ELSE a.con_endymd END) as con_endymd"
+        ' Turns the open-ended end date '99991231' into an empty string.
+        vQuery = vQuery & vbLf & "     , (CASE WHEN a.con_endymd = '99991231' THEN '' ELSE a.con_endymd END) as endymd"
         ' Codes are compared as numbers. Any value outside 04 to 09 gives NULL.
         vQuery = vQuery & vbLf & "     , (CASE WHEN a.con_fromyuhyung = 04 THEN '보험'"
         vQuery = vQuery & vbLf & "             WHEN a.con_fromyuhyung = 05 THEN '의급'"
@@ -168,7 +167,7 @@ Public Class frmConsultSearch
                 ' con_ymd is shown again here as the start date, so columns 0 and 10 always match.
                 row.Cells.Add(New DevComponents.DotNetBar.SuperGrid.GridCell(Dtrim(ds.Rows(intRow).Item("con_ymd"))))
 
-                row.Cells.Add(New DevComponents.DotNetBar.SuperGrid.GridCell(Dtrim(ds.Rows(intRow).Item("con_endymd"))))
+                row.Cells.Add(New DevComponents.DotNetBar.SuperGrid.GridCell(Dtrim(ds.Rows(intRow).Item("endymd"))))
                 '--- 구분
                 row.Cells.Add(New DevComponents.DotNetBar.SuperGrid.GridCell(ds.Rows(intRow).Item("GubunMyung")))
                 row.Cells.Add(New DevComponents.DotNetBar.SuperGrid.GridCell(ds.Rows(intRow).Item("con_request")))

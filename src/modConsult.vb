@@ -3,7 +3,7 @@ Imports pelnodexVarSetup
 
 Module modConsult
     Public Declare Ansi Function GetComputerName Lib "kernel32" Alias "GetComputerNameA" (ByVal lpBuffer As String,
-    ByVal nSize As Long) As Long
+    ByRef nSize As Integer) As Integer
 
     Public CONSULTINDEX As Boolean
 
@@ -562,7 +562,7 @@ Module modConsult
     ''' Uses the latest bsh row on or before Ymd for this admission and returns its trimmed
     ''' bsh_bscode. It returns "" when there is none.
     ''' </summary>
-    Public Function ibwonByungsilSeek(Chart As String, Ibymd As String, Ymd As String, Optional Jinchal As String = "") As String
+    Public Function ibwonByungsilSeek(Chart As String, Ibymd As String, Ymd As String, Optional ByRef Jinchal As String = "") As String
         Dim mDataTable As DataTable = New DataTable
         Dim sSql As String
 
@@ -642,7 +642,7 @@ Module modConsult
         tmpCR.Sex = Trim(dR("con_sex") & "")
         tmpCR.Nai = Trim(dR("con_nai") & "")
         If BsCodeInclude Then
-            If dR("NewBsCode") IsNot Nothing Then
+            If Not IsDBNull(dR("NewBsCode")) Then
                 tmpCR.bsCode = Trim(dR("NewBsCode") & "")
             Else
                 tmpCR.bsCode = Trim(dR("con_bscode") & "")

@@ -140,6 +140,7 @@ Public Class ListTests
         Assert.Equal("성춘향,홍길동", cells(4))
         Assert.Equal("타유형협진,일반협진", cells(12))
         Assert.Equal("4,1", cells(22))
+        Assert.Equal(",", cells(11))
 
         Raise(s.opt_Compete, "OnClick", EventArgs.Empty)
         Assert.Equal("B", cells(13))
@@ -255,6 +256,12 @@ Public Class ListTests
         frm.dtpEndymd.Value = #2026-12-05#
         ClickCell(frm.sprList, 0, 1)
         Assert.Equal("123호", frm.lblBsCode.Text)
+
+        ' No bsh row on or before the date: the consult's own room.
+        Run("UPDATE consult SET con_bscode = '0010555000'")
+        frm.dtpEndymd.Value = #2026-11-30#
+        ClickCell(frm.sprList, 0, 1)
+        Assert.Equal("555호", frm.lblBsCode.Text)
         frm.Dispose()
     End Sub
 End Class
