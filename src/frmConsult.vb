@@ -8,8 +8,6 @@ Partial Public Class frmConsult
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents chkEndYmdEnable As DevExpress.XtraEditors.CheckEdit
-
     Public CurrentUser As cspVarSetup.clsVarSetup.userRecord
 
     ''' <summary>
