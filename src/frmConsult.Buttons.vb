@@ -137,7 +137,7 @@ Partial Public Class frmConsult
 
     Private Sub DataSet()
 
-        TexXtLengthCheck(txtRequest, Request)
+        TextLengthCheck(txtRequest, Request)
 
         ' After this the arrays hold at least 12 request lines (0..11) and 29 consult lines
         ' (0..28), one full printed page each, so page one can always be indexed.
@@ -145,7 +145,7 @@ Partial Public Class frmConsult
             ReDim Preserve Request(11)
         End If
 
-        TexXtLengthCheck(txtConsult, rConsult)
+        TextLengthCheck(txtConsult, rConsult)
 
         If UBound(rConsult) < 28 Then
             ReDim Preserve rConsult(28)
@@ -421,15 +421,15 @@ Partial Public Class frmConsult
                     Dim inSign As Byte() = TryCast(myTable.Rows(0)("con_reqinsign"), Byte())
 
                     ' An up-signature wins over an in-signature. The first 6 characters of the
-                    ' stored signature text are passed as the doctor code.
+                    ' stored signature key (yyyyMM) pick the yearly signature table.
                     If upSign IsNot Nothing AndAlso upSign.Length > 0 Then
                         Dim EMRSignUp = System.Text.Encoding.UTF8.GetString(upSign)
-                        Dim EMRSignDoctor = Strings.Left(EMRSignUp, 6)
-                        Return EMRSignRead1(EMRSignUp, EMRSignDoctor)
+                        Dim EMRSignYm = Strings.Left(EMRSignUp, 6)
+                        Return EMRSignRead1(EMRSignUp, EMRSignYm)
                     ElseIf inSign IsNot Nothing AndAlso inSign.Length > 0 Then
                         Dim EMRSignIn = System.Text.Encoding.UTF8.GetString(inSign)
-                        Dim EMRSignDoctor = Strings.Left(EMRSignIn, 6)
-                        Return EMRSignRead1(EMRSignIn, EMRSignDoctor)
+                        Dim EMRSignYm = Strings.Left(EMRSignIn, 6)
+                        Return EMRSignRead1(EMRSignIn, EMRSignYm)
                     Else
                         ' With no stored signature, the doctor table image is used, checked
                         ' against today's date rather than the record date.
@@ -445,12 +445,12 @@ Partial Public Class frmConsult
 
                     If upSign IsNot Nothing AndAlso upSign.Length > 0 Then
                         Dim EMRSignUp = System.Text.Encoding.UTF8.GetString(upSign)
-                        Dim EMRSignDoctor = Strings.Left(EMRSignUp, 6)
-                        Return EMRSignRead1(EMRSignUp, EMRSignDoctor)
+                        Dim EMRSignYm = Strings.Left(EMRSignUp, 6)
+                        Return EMRSignRead1(EMRSignUp, EMRSignYm)
                     ElseIf inSign IsNot Nothing AndAlso inSign.Length > 0 Then
                         Dim EMRSignIn = System.Text.Encoding.UTF8.GetString(inSign)
-                        Dim EMRSignDoctor = Strings.Left(EMRSignIn, 6)
-                        Return EMRSignRead1(EMRSignIn, EMRSignDoctor)
+                        Dim EMRSignYm = Strings.Left(EMRSignIn, 6)
+                        Return EMRSignRead1(EMRSignIn, EMRSignYm)
                     Else
                         Dim doctorCode As String = JinchalCodeSeek("1", CInt(conR.Auto))
                         Return DocSignImg(doctorCode, Format(Date.Now, "yyyyMMdd"))
@@ -477,24 +477,24 @@ Partial Public Class frmConsult
 
         Dim PD = New Printing.PrintDocument
 
-        Dim FromDoctorName As String = ""
-        Dim ToDoctorName As String = ""
+        Dim FromKwamok As String = ""
+        Dim ToKwamok As String = ""
         Dim TmpYmd As String = modCommon.Mtrim(StartDateInput.Text)
 
 
         Dim fromDoctorSabun = CStr(cmbFromJinchal.SelectedValue)
         Dim toDoctorSabun = CStr(cmbToJinchal.SelectedValue)
 
-        Dim fromDoctorText As String = modCommon.doctorNameSeek(fromDoctorSabun, TmpYmd, FromDoctorName)
-        Dim toDoctorText As String = modCommon.doctorNameSeek(toDoctorSabun, TmpYmd, ToDoctorName)
+        Dim fromDoctorText As String = modCommon.doctorNameSeek(fromDoctorSabun, TmpYmd, FromKwamok)
+        Dim toDoctorText As String = modCommon.doctorNameSeek(toDoctorSabun, TmpYmd, ToKwamok)
 
-        Dim FromkorName As String = modConsult.ktNameSeek("16", FromDoctorName)
-        Dim TokorName As String = modConsult.ktNameSeek("16", ToDoctorName)
+        Dim FromKwamokName As String = modConsult.ktNameSeek("16", FromKwamok)
+        Dim ToKwamokName As String = modConsult.ktNameSeek("16", ToKwamok)
 
         PrintData = New PrintRecord
 
-        PrintData.fromJinchalMessage = fromDoctorText & "(" & FromkorName & ")"
-        PrintData.toJinchalMessage = toDoctorText & "(" & TokorName & ")"
+        PrintData.fromJinchalMessage = fromDoctorText & "(" & FromKwamokName & ")"
+        PrintData.toJinchalMessage = toDoctorText & "(" & ToKwamokName & ")"
         PrintData.ReqDocSignImage = DoctorSignImage("0")
         PrintData.ConDocSignImage = DoctorSignImage("1")
 
@@ -528,9 +528,9 @@ Partial Public Class frmConsult
 
         Try
             ' PD is local, so the handler lives only as long as this print job.
-            AddHandler PD.PrintPage, AddressOf PrintRaiser
+            AddHandler PD.PrintPage, AddressOf PrintDocument_PrintPage
             PD.Print()
-            RemoveHandler PD.PrintPage, AddressOf PrintRaiser
+            RemoveHandler PD.PrintPage, AddressOf PrintDocument_PrintPage
         Catch ex As Exception
             ' Print failures are logged, not raised, so the form stays usable.
             modCommon.ErrLog2(ex.Message, True)

@@ -49,7 +49,7 @@ Partial Class frmConsult
         Me.cmdSearch = New DevComponents.DotNetBar.ButtonX()
         Me.cmdList = New DevComponents.DotNetBar.ButtonX()
         Me.cmdListPrint = New DevComponents.DotNetBar.ButtonItem()
-        Me.cmdListExel = New DevComponents.DotNetBar.ButtonItem()
+        Me.cmdListExcel = New DevComponents.DotNetBar.ButtonItem()
         Me.cmdBatchSave = New DevComponents.DotNetBar.ButtonX()
         Me.cmdSave = New DevComponents.DotNetBar.ButtonX()
         Me.cmdCancel = New DevComponents.DotNetBar.ButtonX()
@@ -303,7 +303,7 @@ Partial Class frmConsult
         Me.cmdList.Name = "cmdList"
         Me.cmdList.Size = New System.Drawing.Size(90, 30)
         Me.cmdList.Style = DevComponents.DotNetBar.eDotNetBarStyle.Office2007
-        Me.cmdList.SubItems.AddRange(New DevComponents.DotNetBar.BaseItem() {Me.cmdListPrint, Me.cmdListExel})
+        Me.cmdList.SubItems.AddRange(New DevComponents.DotNetBar.BaseItem() {Me.cmdListPrint, Me.cmdListExcel})
         Me.cmdList.Symbol = ChrW(&HF022)
         Me.cmdList.SymbolSize = 15.0!
         Me.cmdList.TabIndex = 30
@@ -315,11 +315,11 @@ Partial Class frmConsult
         Me.cmdListPrint.Name = "cmdListPrint"
         Me.cmdListPrint.Text = "명단출력"
         '
-        'cmdListExel
+        'cmdListExcel
         '
-        Me.cmdListExel.GlobalItem = False
-        Me.cmdListExel.Name = "cmdListExel"
-        Me.cmdListExel.Text = "명단엑셀저장"
+        Me.cmdListExcel.GlobalItem = False
+        Me.cmdListExcel.Name = "cmdListExcel"
+        Me.cmdListExcel.Text = "명단엑셀저장"
         '
         'cmdBatchSave
         '
@@ -2335,7 +2335,7 @@ Partial Class frmConsult
     Friend WithEvents LabelX6 As DevComponents.DotNetBar.LabelX
     Friend WithEvents dtpEndymd As DevComponents.Editors.DateTimeAdv.DateTimeInput
     Friend WithEvents cmdListPrint As DevComponents.DotNetBar.ButtonItem
-    Friend WithEvents cmdListExel As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents cmdListExcel As DevComponents.DotNetBar.ButtonItem
     Friend WithEvents pdlgConsult As System.Windows.Forms.PrintDialog
     Friend WithEvents sdlgConsult As System.Windows.Forms.SaveFileDialog
     Friend WithEvents ctmsSelect As System.Windows.Forms.ContextMenuStrip

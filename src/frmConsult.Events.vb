@@ -13,7 +13,7 @@ Partial Public Class frmConsult
     Inherits DevComponents.DotNetBar.OfficeForm
 
 #Region " 인쇄하기 관련 "
-    Private Sub PrintRaiser(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub PrintDocument_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         Dim prt As New clsDrawPrint
         Dim loopF As Integer
         Dim loopT As Integer
@@ -122,7 +122,7 @@ Partial Public Class frmConsult
     End Sub
 #End Region
 
-    Private Sub btn_Cherbang_Click(sender As System.Object, e As System.EventArgs) Handles cmdList.Click
+    Private Sub cmdList_Click(sender As System.Object, e As System.EventArgs) Handles cmdList.Click
     End Sub
 
     Private Sub btn_Exit_Click(sender As System.Object, e As System.EventArgs) Handles cmdExit.Click
@@ -417,7 +417,7 @@ Partial Public Class frmConsult
         Call consultToPrint()
     End Sub
 
-    Private Sub cmdListExel_Click(sender As System.Object, e As System.EventArgs) Handles cmdListExel.Click
+    Private Sub cmdListExcel_Click(sender As System.Object, e As System.EventArgs) Handles cmdListExcel.Click
         ' Excel로 내보내기
         Call consultToExcel()
     End Sub

@@ -106,7 +106,7 @@ Partial Public Class frmConsult
     ''' The drop-down button first puts in the far-future value that the popup close handler checks
     ''' for.
     ''' </summary>
-    Private Sub dtpEymd_ButtonDropDownClick(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles EndDateInput.ButtonDropDownClick
+    Private Sub EndDateInput_ButtonDropDownClick(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles EndDateInput.ButtonDropDownClick
         '우측버튼 무한대 부여
         EndDateInput.Value = "9998-12-31"
     End Sub
@@ -115,7 +115,7 @@ Partial Public Class frmConsult
     ''' If the popup closes without another day picked, the drop-down value becomes the final
     ''' open-ended value.
     ''' </summary>
-    Private Sub dtpEymd_PopupClose(sender As Object, e As EventArgs) Handles EndDateInput.PopupClose
+    Private Sub EndDateInput_PopupClose(sender As Object, e As EventArgs) Handles EndDateInput.PopupClose
         ' This compares text, so it only matches when the culture's short date pattern is
         ' yyyy-MM-dd.
         If EndDateInput.Value.ToShortDateString = "9998-12-31" Then

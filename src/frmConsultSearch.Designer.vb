@@ -25,8 +25,8 @@ Partial Class frmConsultSearch
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmConsultSearch))
         Me.PanelEx1 = New DevComponents.DotNetBar.PanelEx()
         Me.LabelX1 = New DevComponents.DotNetBar.LabelX()
-        Me.opt_Compete = New DevComponents.DotNetBar.Controls.CheckBoxX()
-        Me.opt_notCompete = New DevComponents.DotNetBar.Controls.CheckBoxX()
+        Me.opt_Complete = New DevComponents.DotNetBar.Controls.CheckBoxX()
+        Me.opt_notComplete = New DevComponents.DotNetBar.Controls.CheckBoxX()
         Me.btn_Exit = New DevComponents.DotNetBar.ButtonX()
         Me.sgc_ConsultationList = New DevComponents.DotNetBar.SuperGrid.SuperGridControl()
         Me.PanelEx1.SuspendLayout()
@@ -37,8 +37,8 @@ Partial Class frmConsultSearch
         Me.PanelEx1.CanvasColor = System.Drawing.SystemColors.Control
         Me.PanelEx1.ColorSchemeStyle = DevComponents.DotNetBar.eDotNetBarStyle.StyleManagerControlled
         Me.PanelEx1.Controls.Add(Me.LabelX1)
-        Me.PanelEx1.Controls.Add(Me.opt_Compete)
-        Me.PanelEx1.Controls.Add(Me.opt_notCompete)
+        Me.PanelEx1.Controls.Add(Me.opt_Complete)
+        Me.PanelEx1.Controls.Add(Me.opt_notComplete)
         Me.PanelEx1.Controls.Add(Me.btn_Exit)
         Me.PanelEx1.DisabledBackColor = System.Drawing.Color.Empty
         Me.PanelEx1.Dock = System.Windows.Forms.DockStyle.Top
@@ -65,32 +65,32 @@ Partial Class frmConsultSearch
         Me.LabelX1.TabIndex = 30
         Me.LabelX1.Text = "Consultation 조회...."
         '
-        'opt_Compete
+        'opt_Complete
         '
-        Me.opt_Compete.AutoSize = True
-        Me.opt_Compete.BackgroundStyle.CornerType = DevComponents.DotNetBar.eCornerType.Square
-        Me.opt_Compete.CheckBoxStyle = DevComponents.DotNetBar.eCheckBoxStyle.RadioButton
-        Me.opt_Compete.Location = New System.Drawing.Point(416, 15)
-        Me.opt_Compete.Name = "opt_Compete"
-        Me.opt_Compete.Size = New System.Drawing.Size(51, 18)
-        Me.opt_Compete.Style = DevComponents.DotNetBar.eDotNetBarStyle.StyleManagerControlled
-        Me.opt_Compete.TabIndex = 29
-        Me.opt_Compete.Text = "완료"
+        Me.opt_Complete.AutoSize = True
+        Me.opt_Complete.BackgroundStyle.CornerType = DevComponents.DotNetBar.eCornerType.Square
+        Me.opt_Complete.CheckBoxStyle = DevComponents.DotNetBar.eCheckBoxStyle.RadioButton
+        Me.opt_Complete.Location = New System.Drawing.Point(416, 15)
+        Me.opt_Complete.Name = "opt_Complete"
+        Me.opt_Complete.Size = New System.Drawing.Size(51, 18)
+        Me.opt_Complete.Style = DevComponents.DotNetBar.eDotNetBarStyle.StyleManagerControlled
+        Me.opt_Complete.TabIndex = 29
+        Me.opt_Complete.Text = "완료"
         '
-        'opt_notCompete
+        'opt_notComplete
         '
-        Me.opt_notCompete.AutoSize = True
-        Me.opt_notCompete.BackgroundStyle.CornerType = DevComponents.DotNetBar.eCornerType.Square
-        Me.opt_notCompete.CheckBoxStyle = DevComponents.DotNetBar.eCheckBoxStyle.RadioButton
-        Me.opt_notCompete.Checked = True
-        Me.opt_notCompete.CheckState = System.Windows.Forms.CheckState.Checked
-        Me.opt_notCompete.CheckValue = "Y"
-        Me.opt_notCompete.Location = New System.Drawing.Point(347, 15)
-        Me.opt_notCompete.Name = "opt_notCompete"
-        Me.opt_notCompete.Size = New System.Drawing.Size(64, 18)
-        Me.opt_notCompete.Style = DevComponents.DotNetBar.eDotNetBarStyle.StyleManagerControlled
-        Me.opt_notCompete.TabIndex = 29
-        Me.opt_notCompete.Text = "미완료"
+        Me.opt_notComplete.AutoSize = True
+        Me.opt_notComplete.BackgroundStyle.CornerType = DevComponents.DotNetBar.eCornerType.Square
+        Me.opt_notComplete.CheckBoxStyle = DevComponents.DotNetBar.eCheckBoxStyle.RadioButton
+        Me.opt_notComplete.Checked = True
+        Me.opt_notComplete.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.opt_notComplete.CheckValue = "Y"
+        Me.opt_notComplete.Location = New System.Drawing.Point(347, 15)
+        Me.opt_notComplete.Name = "opt_notComplete"
+        Me.opt_notComplete.Size = New System.Drawing.Size(64, 18)
+        Me.opt_notComplete.Style = DevComponents.DotNetBar.eDotNetBarStyle.StyleManagerControlled
+        Me.opt_notComplete.TabIndex = 29
+        Me.opt_notComplete.Text = "미완료"
         '
         'btn_Exit
         '
@@ -143,6 +143,6 @@ Partial Class frmConsultSearch
     Friend WithEvents btn_Exit As DevComponents.DotNetBar.ButtonX
     Friend WithEvents sgc_ConsultationList As DevComponents.DotNetBar.SuperGrid.SuperGridControl
     Friend WithEvents LabelX1 As DevComponents.DotNetBar.LabelX
-    Friend WithEvents opt_Compete As DevComponents.DotNetBar.Controls.CheckBoxX
-    Friend WithEvents opt_notCompete As DevComponents.DotNetBar.Controls.CheckBoxX
+    Friend WithEvents opt_Complete As DevComponents.DotNetBar.Controls.CheckBoxX
+    Friend WithEvents opt_notComplete As DevComponents.DotNetBar.Controls.CheckBoxX
 End Class

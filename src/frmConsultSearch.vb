@@ -21,7 +21,7 @@ Public Class frmConsultSearch
         ColumnHead()            '--- Grid Title setting
 
         ' Repeats the designer default so the first search always lists only incomplete requests.
-        opt_notCompete.Checked = True
+        opt_notComplete.Checked = True
         ConsultSearch()         '-- 데이터 조회
     End Sub
 
@@ -135,9 +135,9 @@ Public Class frmConsultSearch
 
 
         '--- 완료/미완료
-        If opt_notCompete.Checked = True Then
+        If opt_notComplete.Checked = True Then
             vQuery = vQuery & vbLf & "AND con_end = '0' "
-        ElseIf opt_Compete.Checked = True Then
+        ElseIf opt_Complete.Checked = True Then
             vQuery = vQuery & vbLf & "AND con_end = '1' "
         End If
         ' Appended without vbLf, so the leading space is what keeps it apart from the previous
@@ -199,16 +199,16 @@ Public Class frmConsultSearch
     ''' Re-checks the option if the click left it unchecked, so one status filter always applies.
     ''' The search runs again on every click, even if the option was already checked.
     ''' </summary>
-    Private Sub opt_notCompete_Click(sender As Object, e As EventArgs) Handles opt_notCompete.Click
-        If opt_notCompete.CheckState = CheckState.Unchecked Then
-            opt_notCompete.Checked = True
+    Private Sub opt_notComplete_Click(sender As Object, e As EventArgs) Handles opt_notComplete.Click
+        If opt_notComplete.CheckState = CheckState.Unchecked Then
+            opt_notComplete.Checked = True
         End If
         ConsultSearch()         '-- 데이터 조회
     End Sub
 
-    Private Sub opt_Compete_Click(sender As Object, e As EventArgs) Handles opt_Compete.Click
-        If opt_Compete.CheckState = CheckState.Unchecked Then
-            opt_Compete.Checked = True
+    Private Sub opt_Complete_Click(sender As Object, e As EventArgs) Handles opt_Complete.Click
+        If opt_Complete.CheckState = CheckState.Unchecked Then
+            opt_Complete.Checked = True
         End If
         ConsultSearch()         '-- 데이터 조회
     End Sub

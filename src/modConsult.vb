@@ -791,7 +791,7 @@ Module modConsult
     ''' wrapped after "abc " becomes "abc " &amp; vbCr &amp; vbCr &amp; vbLf &amp; "def", then {"abc
     ''' ", "def"}. Blank text gives rArr two empty elements.
     ''' </summary>
-    Public Sub TexXtLengthCheck(Obj As DevComponents.DotNetBar.Controls.TextBoxX, ByRef rArr() As String)
+    Public Sub TextLengthCheck(Obj As DevComponents.DotNetBar.Controls.TextBoxX, ByRef rArr() As String)
         Dim tmpStr As String = ""
         If Trim(Obj.Text) = "" Then
             ReDim rArr(1)

@@ -142,11 +142,11 @@ Public Class ListTests
         Assert.Equal("4,1", cells(22))
         Assert.Equal(",", cells(11))
 
-        Raise(s.opt_Compete, "OnClick", EventArgs.Empty)
+        Raise(s.opt_Complete, "OnClick", EventArgs.Empty)
         Assert.Equal("B", cells(13))
         Assert.Equal("답변", cells(14))
         Assert.Equal("2026-12-11", cells(11))
-        Raise(s.opt_notCompete, "OnClick", EventArgs.Empty)
+        Raise(s.opt_notComplete, "OnClick", EventArgs.Empty)
         Assert.Equal("D,A", cells(13))
         s.Close()
         frm.Dispose()
