@@ -129,10 +129,8 @@ Partial Public Class frmConsult
 
         modCommon.My_EXECUTE(modCommon.myCon, strQuery, WSREC.DBDir)
 
-        Dim logKind As SaveLogKind = SaveLogKind.eDelete
-
         ' The log filter selects the same con_auto row as the UPDATE above.
-        CsLog.Save(WSREC.DBDir, "consult", logKind, CurrentUser.ID, String.Format("AND con_auto = {0}", crR.Auto))
+        CsLog.Save(WSREC.DBDir, "consult", SaveLogKind.eDelete, CurrentUser.ID, String.Format("AND con_auto = {0}", crR.Auto))
     End Sub
 
     Private Sub DataSet()
@@ -170,15 +168,15 @@ Partial Public Class frmConsult
             Select Case Trim(soIndex)
                 Case "8"
                     If Trim(txtRequest.Text) = "" Then
-                        txtRequest.Text = RTrim(CStr(mySo.Rows(0).Item("so_myung") & ""))
+                        txtRequest.Text = RTrim(mySo.Rows(0).Item("so_myung") & "")
                     Else
-                        txtRequest.Text = txtRequest.Text & vbCrLf & RTrim(CStr(mySo.Rows(0).Item("so_myung") & ""))
+                        txtRequest.Text = txtRequest.Text & vbCrLf & RTrim(mySo.Rows(0).Item("so_myung") & "")
                     End If
                 Case "9"
                     If Trim(txtConsult.Text) = "" Then
-                        txtConsult.Text = RTrim(CStr(mySo.Rows(0).Item("so_myung") & ""))
+                        txtConsult.Text = RTrim(mySo.Rows(0).Item("so_myung") & "")
                     Else
-                        txtConsult.Text = txtConsult.Text & vbCrLf & RTrim(CStr(mySo.Rows(0).Item("so_myung") & ""))
+                        txtConsult.Text = txtConsult.Text & vbCrLf & RTrim(mySo.Rows(0).Item("so_myung") & "")
                     End If
             End Select
         End If

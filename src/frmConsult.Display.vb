@@ -96,20 +96,13 @@ Partial Public Class frmConsult
             historyList(conR)
         End If
 
-        Dim cjSel = cmbToJinchal.SelectedItem
-        Dim kvp = If(cjSel Is Nothing, New KeyValuePair(Of String, String), CType(cjSel, KeyValuePair(Of String, String)))
-        Dim sCode As String = kvp.Key
-
         Dim oSetting = New My.MySettings()
         ConsultPeriod = oSetting.ConsultPeriod
-        Dim dStartDate As Date = StartDateInput.Value
-        Dim dEndDate As Date = Nothing
 
         ' A positive ConsultPeriod overrides the end date loaded by ConsultDisplay: a period of 7
         ' sets the end to the start date plus 7 days. Zero or less keeps the loaded end date.
         If ConsultPeriod > 0 Then
-            dEndDate = dStartDate.AddDays(ConsultPeriod)
-            EndDateInput.Value = dEndDate
+            EndDateInput.Value = StartDateInput.Value.AddDays(ConsultPeriod)
         End If
 
         If conR.Etc3 <> "" AndAlso Microsoft.VisualBasic.Left(conR.Etc3, 8) <> "00010101" Then
@@ -122,8 +115,7 @@ Partial Public Class frmConsult
             dtpConETime.Value = Nothing
         End If
 
-        Dim oOption = New My.MySettings
-        If oOption.EndYmdLock Then
+        If oSetting.EndYmdLock Then
             ChkEndYmdLock.Checked = True
         Else
             ChkEndYmdLock.Checked = False
@@ -318,7 +310,7 @@ Partial Public Class frmConsult
         If dt.Rows.Count > 0 Then
             Dim Dict_ As New Dictionary(Of String, String)
             For i As Integer = 0 To dt.Rows.Count - 1
-                Dim rowYh As String = Trim(Trim(dt.Rows(i)("bh_yuhyung") & ""))
+                Dim rowYh As String = Trim(dt.Rows(i)("bh_yuhyung") & "")
                 Select Case rowYh
                     Case "04"
                         Dict_.Add("04", "보험")

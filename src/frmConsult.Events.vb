@@ -130,12 +130,12 @@ Partial Public Class frmConsult
     End Sub
 
     Private Sub btn_rCodeSearch_Click(sender As System.Object, e As System.EventArgs) Handles cmdRCodeSeek.Click
-        Dim cls As Object = New Object
+        Dim cls As Object
         Dim seekStr As String = ""
         Dim fKeyword As String = ""
         Dim fpath As String = ""
 
-        fKeyword = CStr(8)
+        fKeyword = "8"
         fpath = "cspSeek.dll"
         ' The object is late bound, so a misnamed method or wrong argument fails only at run time,
         ' when the button is clicked.
@@ -147,12 +147,12 @@ Partial Public Class frmConsult
     End Sub
 
     Private Sub btn_rCodeRegister_Click(sender As System.Object, e As System.EventArgs) Handles cmdRCodeAdd.Click
-        Dim cls As Object = New Object
+        Dim cls As Object
         Dim seekOriStr As String = ""
         Dim fKeyword As Integer
         Dim fpath As String = ""
 
-        seekOriStr = RTrim(CType(txtRequest, TextBox).Text)
+        seekOriStr = RTrim(txtRequest.Text)
         fKeyword = 7
         fpath = "cspKicho.dll"
         cls = DllReflection(fpath, "clsKicho")
@@ -160,12 +160,12 @@ Partial Public Class frmConsult
     End Sub
 
     Private Sub btn_cCodeSearch_Click(sender As System.Object, e As System.EventArgs) Handles cmdCCodeSeek.Click
-        Dim cls As Object = New Object
+        Dim cls As Object
         Dim seekStr As String = ""
         Dim fKeyword As String = ""
         Dim fpath As String = ""
 
-        fKeyword = CStr(9)
+        fKeyword = "9"
         fpath = "cspSeek.dll"
         cls = DllReflection(fpath, "clsSeek")
         cls.Sosearch(WSREC, myCon, fKeyword, seekStr)
@@ -174,12 +174,12 @@ Partial Public Class frmConsult
     End Sub
 
     Private Sub btn_cCodeRegister_Click(sender As System.Object, e As System.EventArgs) Handles cmdCCodeAdd.Click
-        Dim cls As Object = New Object
+        Dim cls As Object
         Dim seekOriStr As String = ""
         Dim fKeyword As Integer
         Dim fpath As String = ""
 
-        seekOriStr = RTrim(CType(txtConsult, TextBox).Text)
+        seekOriStr = RTrim(txtConsult.Text)
         fKeyword = 8
         fpath = "cspKicho.dll"
         cls = DllReflection(fpath, "clsKicho")
@@ -289,7 +289,7 @@ Partial Public Class frmConsult
         Dim col As Integer = 0
         Select Case e.KeyCode
             Case Keys.Enter
-                seekStr = Trim(CType(txtSeek, TextBox).Text)
+                seekStr = Trim(txtSeek.Text)
                 ' A number shorter than 9 characters is treated as a chart number and zero-padded
                 ' to 8 digits, so "123" becomes "00000123", then searched in column 1. Anything
                 ' else is searched in column 3.
@@ -301,7 +301,7 @@ Partial Public Class frmConsult
                 End If
                 SpreadSeek(sprList, col, seekStr)
                 ' The box is cleared after every Enter, whether or not a match was found.
-                CType(txtSeek, TextBox).Text = ""
+                txtSeek.Text = ""
         End Select
     End Sub
 
@@ -317,7 +317,7 @@ Partial Public Class frmConsult
     Private Sub ibwonSeek(Optional ByVal seekGubun As String = "수진자명")
 
         Dim seekStr As String = ""
-        Dim cls As Object = New Object
+        Dim cls As Object
 
         cls = DllReflection("cspSeek.dll", "clsSeek")
         cls.IbSearch(WSREC, WKSREC, myCon, "1", seekGubun, seekStr)

@@ -65,7 +65,7 @@ Partial Public Class frmConsult
         PrintInfo.ShowRowHeader = PrintHeader.Hide
         PrintInfo.UseSmartPrint = True
         PrintInfo.ShowGrid = True
-        PrintInfo.ShowShadows() = False
+        PrintInfo.ShowShadows = False
 
         PrintInfo.Margin = printMargin
         PrintInfo.Header = strTitle
@@ -202,13 +202,10 @@ Partial Public Class frmConsult
         Else
             Dim Mysetting As New My.MySettings
             ConsultPeriod = Mysetting.ConsultPeriod
-            Dim Ymd As Date = StartDateInput.Value
-            Dim CEymd As Date = Date.MinValue
             If ConsultPeriod > 0 Then
                 ' With a period of 14 the end date falls two weeks after the start, and the time
                 ' part of the start value is carried over.
-                CEymd = Ymd.AddDays(ConsultPeriod)
-                EndDateInput.Value = CEymd
+                EndDateInput.Value = StartDateInput.Value.AddDays(ConsultPeriod)
             End If
         End If
         Frm.Dispose()
@@ -221,11 +218,8 @@ Partial Public Class frmConsult
         Else
             Dim Mysetting As New My.MySettings
             ConsultPeriod = Mysetting.ConsultPeriod
-            Dim Ymd As Date = StartDateInput.Value
-            Dim CEymd As Date = Date.MinValue
             If ConsultPeriod > 0 Then
-                CEymd = Ymd.AddDays(ConsultPeriod)
-                EndDateInput.Value = CEymd
+                EndDateInput.Value = StartDateInput.Value.AddDays(ConsultPeriod)
             End If
         End If
     End Sub

@@ -481,9 +481,8 @@ Partial Public Class frmConsult
 
         Dim cmdID As Integer
         My_EXECUTE(myCon, sQuery, WSREC.DBDir, cmdID)
-        Dim logType As SaveLogKind = SaveLogKind.INSERT
         ' The log entry is found by the cmdID that My_EXECUTE fills in.
-        CsLog.Save(WSREC.DBDir, "consult", logType, CurrentUser.ID, String.Format("AND con_auto = {0}", cmdID))
+        CsLog.Save(WSREC.DBDir, "consult", SaveLogKind.INSERT, CurrentUser.ID, String.Format("AND con_auto = {0}", cmdID))
 
     End Sub
 

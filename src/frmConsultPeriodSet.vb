@@ -32,7 +32,7 @@ Public Class frmConsultPeriodSet
 
     Private Sub txtDay_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtDay.KeyPress
         ' Allows minus, digits, backspace and Ctrl+A, Ctrl+C, Ctrl+V; every other key is dropped.
-        If Not (e.KeyChar = Chr(45) Or (e.KeyChar > Chr(47) And e.KeyChar < Chr(58)) Or e.KeyChar = Convert.ToChar(8) Or (e.KeyChar = Chr(1) Or e.KeyChar = Chr(3) Or e.KeyChar = Chr(22))) Then
+        If Not (e.KeyChar = Chr(45) Or (e.KeyChar > Chr(47) And e.KeyChar < Chr(58)) Or e.KeyChar = ControlChars.Back Or (e.KeyChar = Chr(1) Or e.KeyChar = Chr(3) Or e.KeyChar = Chr(22))) Then
             e.Handled = True
         End If
     End Sub

@@ -492,7 +492,7 @@ Module modConsult
         ' LAST_INSERT_ID per connection.
         Dim esAuto As Double = esAutoSeek(tEMRSignTable)
 
-        tEMRSignAuto = Left(Ymd, 6) & Format(Val(esAuto), "0000000000")
+        tEMRSignAuto = Left(Ymd, 6) & Format(esAuto, "0000000000")
         ' When tPJinchal is blank, tEMRDocSignAuto keeps whatever value the caller passed in.
         If Trim(tPJinchal) <> "" Then
             '외래파일이면 동일한 EMR 서명자동을 사용한다
@@ -530,7 +530,7 @@ Module modConsult
 
         Dim sSql As String
         sSql = " SELECT es_sign FROM emrsign" + Left(Ymd, 4)
-        sSql += " WHERE es_auto = " & Val(tmpAuto)
+        sSql += " WHERE es_auto = " & tmpAuto
         Dim tmpTable As DataTable = My_SELECT(myCon, sSql, WSREC.DBDir)
         If tmpTable.Rows.Count > 0 Then
             If IsDBNull(tmpTable.Rows(0)("es_sign")) Then
@@ -706,7 +706,6 @@ Module modConsult
             Return True
         Else
             Dim tItGj As String = Trim(mDataTable.Rows(0)("it_gubun") & "")
-            Dim tTemp As String = Trim(mDataTable.Rows(0)("it_teymd") & "")
             Select Case Trim(tItGj)
                 Case "2"
                     Return True
